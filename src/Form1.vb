@@ -246,8 +246,9 @@ Public Class Form1
         On Error Resume Next
         If linee9 >= 0 Then
             ' This relies on the time being the last thing buttons() writes. Eleven characters is
-            ' the length of a value such as "12:00:00 AM".
-            DateTimePicker1.Text = Microsoft.VisualBasic.Right(fileReader, 11)
+            ' the length of a value such as "12:00:00 AM"; a shorter one such as "7:30:00 AM" comes
+            ' with the space before it, which is trimmed.
+            DateTimePicker1.Text = Trim(Microsoft.VisualBasic.Right(fileReader, 11))
         Else
             DateTimePicker1.Text = "12:00:00 AM"
 
@@ -425,7 +426,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub CheckBox3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckedChanged
         If CheckBox3.Checked = True Then
             CheckBox3.ForeColor = Color.Lime
         Else : CheckBox3.ForeColor = Color.Red

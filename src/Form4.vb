@@ -1,0 +1,9 @@
+Public Class Form4
+
+    ''' <summary>
+    ''' Closes only this window; the program keeps running.
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Me.Close()
+    End Sub
+End Class
