@@ -7,6 +7,7 @@ Public Class StartTests
         Dim folder = AppDomain.CurrentDomain.BaseDirectory
         Dim start As New ProcessStartInfo(Path.Combine(folder, "Daldeto"), """" & Path.Combine(folder, "Daldeto.exe") & """")
         start.UseShellExecute = False
+        start.RedirectStandardError = True
         start.EnvironmentVariables("HOME") = home
         Return Process.Start(start)
     End Function
