@@ -554,7 +554,9 @@ Public Class Form1
             MyDocuments = .SpecialFolders("MyDocuments")
 
             sPath = MyDocuments & "\Daldeto.dll"
-            Label35.Text = DateTimePicker1.Text
+            ' Value gives the time in the picker's Time format even before the Advance tab has
+            ' been shown, when the picker's Text is still empty under Mono.
+            Label35.Text = DateTimePicker1.Value.ToLongTimeString()
             If CheckBox1.Checked = True And CheckBox3.Checked = True Then
                 ' Load reads this string by substring search. "Sleep Computer On Selected Weeks",
                 ' "Start" and "WeekAuto" mark weekly mode whatever the action is. "Time " and the

@@ -33,7 +33,7 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
-    Public Sub WeeklyScheduleIsSavedByOkAndRestoredWithItsStatusLine()
+    Public Sub WeeklyScheduleIsSavedByOkRestoredWithItsStatusLineAndKeptByMinimize()
         Dim form = StartForm1()
         form.TabControl1.SelectedTab = form.TabPage2
         form.CheckBox1.Checked = True
@@ -50,6 +50,11 @@ Public Class SettingsTests
         Assert.Equal("07:30:00", form.DateTimePicker1.Value.ToString("HH:mm:ss"))
         Assert.True(form.CheckBox3.Checked)
         Assert.True(form.Timer2.Enabled)
+        Assert.Equal("Automatically Stand By on selected weeks at: 07:30:00 AM", form.Label8.Text)
+        ' Minimize after the restart, with the Advance tab never shown, keeps the time.
+        Click(form.Button3)
+        form = StartForm1(Nothing)
+        Assert.Equal("07:30:00", form.DateTimePicker1.Value.ToString("HH:mm:ss"))
         Assert.Equal("Automatically Stand By on selected weeks at: 07:30:00 AM", form.Label8.Text)
     End Sub
 End Class
