@@ -962,6 +962,7 @@ Public Class Form1
 
         Else
             e.Cancel = False
+            NotifyIcon1.Dispose()
 
         End If
     End Sub
