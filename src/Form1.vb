@@ -116,7 +116,8 @@ Public Class Form1
         ' running.
         Dim proc() As Process = Process.GetProcessesByName(Application.ProductName)
         If proc.Length > 1 Then
-            Application.ExitThread()
+            NotifyIcon1.Dispose()
+            End
             Exit Sub
 
         End If

@@ -21,6 +21,7 @@ Public Class StartTests
             Assert.True(Pump(20, Function() File.Exists(Path.Combine(home, "Daldeto.dll"))))
             second = StartProgram(home)
             Assert.True(second.WaitForExit(20000))
+            Assert.Equal(0, second.ExitCode)
             Assert.False(first.HasExited)
         Finally
             For Each copy In {first, second}
