@@ -118,7 +118,6 @@ Public Class Form1
         If proc.Length > 1 Then
             NotifyIcon1.Dispose()
             End
-            Exit Sub
 
         End If
 
