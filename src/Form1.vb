@@ -6,7 +6,7 @@ Public Class Form1
     Private Declare Function SetFileAttributes Lib "kernel32" Alias _
                             "SetFileAttributesA" _
                              (ByVal lpFileName As String, _
-                             ByVal dwFileAttributes As Long) As Long
+                             ByVal dwFileAttributes As Integer) As Integer
     Private Declare Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal process As IntPtr, ByVal minimumWorkingSetSize As Integer, ByVal maximumWorkingSetSize As Integer) As Integer
     Private Declare Function FindWindowEx Lib "user32" Alias _
  "FindWindowExA" (ByVal hWnd1 As Long, _

@@ -70,7 +70,7 @@ Module SystemLockstatus
         RetValue = SystemParametersInfo(SPI_SCREENSAVERRUNNING, 0, BOOLin, 0)
 
         RetValue = SystemParametersInfo(SPI_SCREENSAVERRUNNING, BOOLin, 0, 0)
-        ' A running screensaver is stopped as a side effect. The function returns False when none
+        ' A running screensaver turns the monitor off. The function returns False when none
         ' is running.
         If BOOLin Then
             SSRunning = True

@@ -21,7 +21,7 @@ static int desktop_has(const char *name)
     return desktop_path(name, path, sizeof path) && access(path, F_OK) == 0;
 }
 
-int64_t SetFileAttributesA(const char *file_name, int64_t attributes) { return 1; }
+int SetFileAttributesA(const char *file_name, uint32_t attributes) { return 1; }
 
 int SetProcessWorkingSetSize(void *process, int minimum, int maximum) { return 1; }
 
