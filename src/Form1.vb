@@ -135,8 +135,7 @@ Public Class Form1
         ' existing settings file would look missing and would be recreated empty.
         If Dir(sPath, FileAttribute.Hidden + FileAttribute.System) = "" Then
             File.Create(sPath).Dispose()
-            ' The value 2 + 4 sets the hidden and system attributes.
-            SetFileAttributes(sPath, 2 + 4)
+            SetFileAttributes(sPath, FileAttribute.Hidden + FileAttribute.System)
         End If
         If Dir(MyDocuments & "\MPSexp.dll", FileAttribute.Hidden + FileAttribute.System) = "" Then
         Else
@@ -565,17 +564,17 @@ Public Class Form1
                 Label33.Text = Label21.Text & "   " & Label22.Text & " " & Label23.Text & " " & Label24.Text & " " & Label25.Text & " " & Label26.Text & " " & Label27.Text & " " & Label28.Text & " " & Label34.Text & " Sleep Computer On Selected Weeks " & "Start " & Label38.Text & " " & Label42.Text & " " & "Time " & Label35.Text
                 ' A StreamWriter that overwrites a hidden file throws. The attributes are dropped
                 ' first and set again after the write.
-                SetFileAttributes(sPath, 0)
+                SetFileAttributes(sPath, FileAttribute.Normal)
                 Dim writer As New IO.StreamWriter(sPath)
                 writer.Write(Label33.Text)
                 writer.Close()
-                SetFileAttributes(sPath, 2 + 4)
+                SetFileAttributes(sPath, FileAttribute.Hidden + FileAttribute.System)
             Else
-                SetFileAttributes(sPath, 0)
+                SetFileAttributes(sPath, FileAttribute.Normal)
                 Dim writer As New IO.StreamWriter(sPath)
                 writer.Write(Label21.Text & " " & Label42.Text)
                 writer.Close()
-                SetFileAttributes(sPath, 2 + 4)
+                SetFileAttributes(sPath, FileAttribute.Hidden + FileAttribute.System)
             End If
         End With
        
@@ -777,11 +776,11 @@ Public Class Form1
             Dim MyDocuments As Object = .SpecialFolders("MyDocuments")
             FILE_NAME = MyDocuments & "\Daldeto.dll"
         End With
-        SetFileAttributes(FILE_NAME, 0)
+        SetFileAttributes(FILE_NAME, FileAttribute.Normal)
         Dim writer As New IO.StreamWriter(FILE_NAME)
         writer.Write(Label21.Text)
         writer.Close()
-        SetFileAttributes(FILE_NAME, 2 + 4)
+        SetFileAttributes(FILE_NAME, FileAttribute.Hidden + FileAttribute.System)
         Sun.CheckState = CheckState.Unchecked
         Mon.CheckState = CheckState.Unchecked
         Tue.CheckState = CheckState.Unchecked
