@@ -33,13 +33,13 @@ Public Class Form1
 
     End Sub
    
-    Private Sub Startup_with_Windows_Click_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Startup_with_Windows_Click.CheckedChanged
+    Private Sub Startup_with_Windows_Chk_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Startup_with_Windows_Chk.CheckedChanged
         StartupYes_No()
 
 
     End Sub
     Sub StartupYes_No()
-        If Startup_with_Windows_Click.Checked Then
+        If Startup_with_Windows_Chk.Checked Then
             StartWithWindowsToolStripMenuItem.CheckState = CheckState.Checked
             Dim SaveIn As String
             Dim shortcut
@@ -295,10 +295,10 @@ Public Class Form1
 
         linr = Dir(sPath2 & "\" & sPath, FileAttribute.Normal)
         If linr <> "" Then
-            Startup_with_Windows_Click.Checked = True
+            Startup_with_Windows_Chk.Checked = True
             StartWithWindowsToolStripMenuItem.Checked = True
         Else
-            Startup_with_Windows_Click.Checked = False
+            Startup_with_Windows_Chk.Checked = False
             StartWithWindowsToolStripMenuItem.Checked = False
         End If
         objShell = Nothing
@@ -374,11 +374,11 @@ Public Class Form1
 
     Private Sub StartWithWindowsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartWithWindowsToolStripMenuItem.Click
         If StartWithWindowsToolStripMenuItem.Checked = False Then
-            Startup_with_Windows_Click.Checked = True
+            Startup_with_Windows_Chk.Checked = True
             StartWithWindowsToolStripMenuItem.Checked = True
         Else
             StartWithWindowsToolStripMenuItem.Checked = True
-            Startup_with_Windows_Click.Checked = False
+            Startup_with_Windows_Chk.Checked = False
             StartWithWindowsToolStripMenuItem.Checked = False
         End If
 

@@ -8,12 +8,12 @@ Public Class SettingsTests
         form.StartWithWindowsToolStripMenuItem.PerformClick()
         Assert.True(File.Exists(shortcut))
         form = StartForm1(Nothing)
-        Assert.True(form.Startup_with_Windows_Click.Checked)
+        Assert.True(form.Startup_with_Windows_Chk.Checked)
         Assert.True(form.StartWithWindowsToolStripMenuItem.Checked)
-        form.Startup_with_Windows_Click.Checked = False
+        form.Startup_with_Windows_Chk.Checked = False
         Assert.False(File.Exists(shortcut))
         form = StartForm1(Nothing)
-        Assert.False(form.Startup_with_Windows_Click.Checked)
+        Assert.False(form.Startup_with_Windows_Chk.Checked)
         Assert.False(form.StartWithWindowsToolStripMenuItem.Checked)
     End Sub
 
