@@ -244,9 +244,9 @@ Public Class Form1
         linee9 = fileReader.IndexOf("Time")
         On Error Resume Next
         If linee9 >= 0 Then
-            ' This relies on the time being the last thing buttons() writes. Eleven characters is
-            ' the length of a value such as "12:00:00 AM"; a shorter one such as "7:30:00 AM" comes
-            ' with the space before it, which is trimmed.
+            ' This relies on the time being the last thing SaveSettings() writes. Eleven characters
+            ' is the length of a value such as "12:00:00 AM"; a shorter one such as "7:30:00 AM"
+            ' comes with the space before it, which is trimmed.
             DateTimePicker1.Text = Trim(Microsoft.VisualBasic.Right(fileReader, 11))
         Else
             DateTimePicker1.Text = "12:00:00 AM"
@@ -435,8 +435,8 @@ Public Class Form1
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' Weekly mode needs at least one day. Label38 must be set before buttons() runs, because
-        ' buttons() writes it into the file.
+        ' Weekly mode needs at least one day. Label38 must be set before SaveSettings() runs,
+        ' because SaveSettings() writes it into the file.
         If CheckBox1.Checked = True And Sun.Checked = False And Mon.Checked = False And Tue.Checked = False And Wed.Checked = False And Thu.Checked = False And Fri.Checked = False And Sat.Checked = False Then
             MsgBox("Please Select Weekends", , "Select Weekends")
             Label38.Text = ""
@@ -444,7 +444,7 @@ Public Class Form1
         Else : Label38.Text = "WeekAuto"
             ' The settings are saved here, before Start is checked, so they are written even if
             ' the next test returns.
-            buttons()
+            SaveSettings()
         End If
         If CheckBox3.Checked = False Then
             MsgBox("Please Select Start Checkbox", , "Select CheckBox")
@@ -545,7 +545,7 @@ Public Class Form1
         End If
 
     End Sub
-    Sub buttons()
+    Sub SaveSettings()
         Dim sPath As String
         Dim MyDocuments As Object
 
@@ -846,7 +846,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        buttons()
+        SaveSettings()
         Me.Hide()
 
     End Sub
@@ -871,7 +871,8 @@ Public Class Form1
     Private Sub Sun_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Sun.CheckedChanged
         If Sun.Checked = True Then
             Sun.ForeColor = Color.Lime
-            ' Label22 through Label28 carry the chosen day names into the string buttons() saves.
+            ' Label22 through Label28 carry the chosen day names into the string that SaveSettings()
+            ' writes.
             Label22.Text = "Sun"
         Else
             Sun.ForeColor = Color.PaleGoldenrod
